@@ -1,0 +1,3 @@
+''' <summary>The grid that AktarimUI places on each transfer tab.</summary>
+Public Class UserControl1
+End Class

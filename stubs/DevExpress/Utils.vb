@@ -1,0 +1,59 @@
+' Stand-in for DevExpress (not served by any registry): the DevExpress.Utils, DevExpress.Data and
+' namespace members that CallaRio's files call, over System.Windows.Forms.
+Imports System.ComponentModel
+
+Namespace DevExpress.Utils
+    Public Enum ToolTipAnchor
+        [Default]
+    End Enum
+
+    Public Class KeyShortcut
+        Public Sub New(key As Keys)
+        End Sub
+    End Class
+
+    ''' <summary>Font choice of a control; Changed lets the owner apply it.</summary>
+    Public Class AppearanceObject
+        Private _font As Font
+        Public Event Changed As EventHandler
+        Public ReadOnly Property Options As New AppearanceOptions
+
+        Public Property Font As Font
+            Get
+                Return _font
+            End Get
+            Set(value As Font)
+                _font = value
+                RaiseEvent Changed(Me, EventArgs.Empty)
+            End Set
+        End Property
+    End Class
+
+    Public Class AppearanceOptions
+        Public Property UseFont As Boolean
+    End Class
+
+    Public Class SerializableAppearanceObject
+        Inherits AppearanceObject
+    End Class
+End Namespace
+
+Namespace DevExpress.Data
+    Public Class SelectionChangedEventArgs
+        Inherits EventArgs
+    End Class
+
+    Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
+End Namespace
+
+Namespace DevExpress.XtraBars.Helpers
+    ''' <summary>Holds the namespace that AktarimUI imports; nothing in it is called.</summary>
+    Public NotInheritable Class NamespaceHolder
+    End Class
+End Namespace
+
+Namespace DevExpress.XtraGrid.Columns
+    ''' <summary>Holds the namespace that AktarimUI imports; nothing in it is called.</summary>
+    Public NotInheritable Class NamespaceHolder
+    End Class
+End Namespace
