@@ -371,8 +371,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 Dim CariTip As Integer = 0
                 Dim CariRefNo As Integer = 0
                 Dim CariItemNo As Integer = 0
-                ' These address variables are declared outside the loop, so they persist from one
-                ' row to the next.
+                ' These address variables are declared outside the loop and emptied for each row.
                 Dim VegerAdres As New List(Of String)
                 Dim Adres1 As String = ""
                 Dim Adres2 As String = ""
@@ -423,6 +422,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
                             ' The address is cut into 75-character pieces. Only the first three
                             ' are kept, so anything past 225 characters is dropped.
+                            Adres1 = "" : Adres2 = "" : Adres3 = ""
                             If Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ADRES").ToString.Length > 0 Then
                                 VegerAdres = VeriyiParcalaraAyir(StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ADRES").ToString))
                                 ' A missing piece becomes an empty string, never Nothing.

@@ -73,7 +73,7 @@ Public Class Session
         Dim database = field(68)
         If database = "" Then database = "master"
         Dim csb As New NpgsqlConnectionStringBuilder With {.Host = "127.0.0.1", .Port = PgPort, .Username = user,
-            .Password = Encoding.Unicode.GetString(secret), .Database = database.ToLowerInvariant()}
+            .Password = Encoding.Unicode.GetString(secret), .Database = database.ToLowerInvariant(), .Pooling = False}
         Try
             Db = New NpgsqlConnection(csb.ConnectionString)
             Db.Open()
