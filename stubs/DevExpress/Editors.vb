@@ -251,8 +251,9 @@ Namespace DevExpress.XtraEditors
 
         Friend Sub UpdateNullText()
             NullLabel.Text = Properties?.NullText
-            NullLabel.Visible = Text = "" AndAlso NullLabel.Text <> ""
-            If NullLabel.Visible Then NullLabel.BringToFront()
+            Dim empty = Text = "" AndAlso NullLabel.Text <> ""
+            NullLabel.Visible = empty
+            If empty Then NullLabel.BringToFront()
         End Sub
 
         Private Sub ShowPopup()
