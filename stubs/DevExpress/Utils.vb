@@ -1,6 +1,5 @@
 ' Stand-in for DevExpress (not served by any registry): the DevExpress.Utils, DevExpress.Data and
 ' namespace members that CallaRio's files call, over System.Windows.Forms.
-Imports System.ComponentModel
 
 Namespace DevExpress.Utils
     Public Enum ToolTipAnchor
