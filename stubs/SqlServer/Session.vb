@@ -189,7 +189,7 @@ Public Class Session
     Private Shared Function ReadValue(r As BinaryReader) As Object
         Dim type = r.ReadByte()
         Select Case type
-            Case &HE7, &HA7, &HEF, &HAF
+            Case &HE7
                 Dim max = r.ReadUInt16()
                 r.ReadBytes(5)
                 Dim bytes As Byte()
@@ -208,14 +208,12 @@ Public Class Session
                     If length = &HFFFF Then Return DBNull.Value
                     bytes = r.ReadBytes(length)
                 End If
-                Return If(type = &HE7 OrElse type = &HEF, Encoding.Unicode.GetString(bytes), Encoding.Latin1.GetString(bytes))
-            Case &H26, &H68, &H6D, &H6F
+                Return Encoding.Unicode.GetString(bytes)
+            Case &H26, &H6F
                 r.ReadByte()
                 Dim length = r.ReadByte()
                 If length = 0 Then Return DBNull.Value
                 Dim b = r.ReadBytes(length)
-                If type = &H68 Then Return b(0) <> 0
-                If type = &H6D Then Return If(length = 4, CDbl(BitConverter.ToSingle(b, 0)), BitConverter.ToDouble(b, 0))
                 If type = &H6F Then Return New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(b, 0)).AddMilliseconds(BitConverter.ToUInt32(b, 4) / 0.3)
                 Return If(length = 1, CInt(b(0)), If(length = 2, CInt(BitConverter.ToInt16(b, 0)), If(length = 4, BitConverter.ToInt32(b, 0), CObj(BitConverter.ToInt64(b, 0)))))
             Case &H6A, &H6C
@@ -227,11 +225,6 @@ Public Class Session
                 Dim magnitude As New BigInteger(r.ReadBytes(length - 1).Concat({CByte(0)}).ToArray())
                 Dim value = CDec(magnitude) / CDec(BigInteger.Pow(10, scale))
                 Return If(positive, value, -value)
-            Case &H28
-                Dim length = r.ReadByte()
-                If length = 0 Then Return DBNull.Value
-                Dim b = r.ReadBytes(3)
-                Return DateTime.MinValue.AddDays(b(0) Or (b(1) << 8) Or (b(2) << 16))
         End Select
         Throw New TSqlException(8016, "Parameter type 0x" & type.ToString("X2") & " is not supported by the stand-in.")
     End Function
@@ -323,15 +316,15 @@ Public Class Session
         End Try
     End Sub
 
-    ''' <summary>COLMETADATA and ROW tokens: integers, decimals (scale of the widest value), floats,
-    ''' booleans, dates, date-times; everything else as UTF-16 text.</summary>
+    ''' <summary>COLMETADATA and ROW tokens: integers, decimals (scale of the widest value), dates,
+    ''' date-times; everything else as UTF-16 text.</summary>
     Private Function WriteResult(reader As NpgsqlDataReader) As Long
         Dim count = reader.FieldCount
         Dim kinds(count - 1) As String
         For i = 0 To count - 1
             Dim t = reader.GetDataTypeName(i)
             kinds(i) = If(t = "integer" OrElse t = "smallint" OrElse t = "bigint", t, If(t.StartsWith("numeric"), "numeric",
-                If(t = "double precision" OrElse t = "real", "float", If(t = "boolean" OrElse t = "date", t, If(t.StartsWith("timestamp"), "timestamp", "text")))))
+                If(t = "date", t, If(t.StartsWith("timestamp"), "timestamp", "text"))))
         Next
         Dim rows As New List(Of Object())
         While reader.Read()
@@ -354,8 +347,6 @@ Public Class Session
                 Case "integer" : W.Write(New Byte() {&H26, 4})
                 Case "bigint" : W.Write(New Byte() {&H26, 8})
                 Case "numeric" : W.Write(New Byte() {&H6A, 17, 38, CByte(scales(i))})
-                Case "float" : W.Write(New Byte() {&H6D, 8})
-                Case "boolean" : W.Write(New Byte() {&H68, 1})
                 Case "date" : W.Write(CByte(&H28))
                 Case "timestamp" : W.Write(New Byte() {&H6F, 8})
                 Case Else
@@ -384,8 +375,6 @@ Public Class Session
             Case "smallint" : W.Write(CByte(2)) : W.Write(CShort(value))
             Case "integer" : W.Write(CByte(4)) : W.Write(CInt(value))
             Case "bigint" : W.Write(CByte(8)) : W.Write(CLng(value))
-            Case "float" : W.Write(CByte(8)) : W.Write(CDbl(value))
-            Case "boolean" : W.Write(CByte(1)) : W.Write(CByte(If(CBool(value), 1, 0)))
             Case "numeric"
                 Dim d = CDec(value)
                 Dim bits = Decimal.GetBits(d)
