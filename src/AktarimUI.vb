@@ -32,8 +32,8 @@ Public Class AktarimUI
         KaynakHedefDoldur()
         ' Secili Database Baglantisi 
         Try
-            ' Values are wrapped in single quotes inside the connection string.
-            Baglan.ConnectionString = "Data Source='" & txtKaynakServer.Text & "';Initial Catalog='" & txtKaynakVtAdi.Text & "';Persist Security Info=True;User ID='" & txtKaynakKadi.Text & "';Password='" & txtKaynakSifre.Text & "'"
+            ' The builder quotes each value, so a quote or semicolon stays inside its value.
+            Baglan.ConnectionString = New SqlConnectionStringBuilder With {.DataSource = txtKaynakServer.Text, .InitialCatalog = txtKaynakVtAdi.Text, .PersistSecurityInfo = True, .UserID = txtKaynakKadi.Text, .Password = txtKaynakSifre.Text}.ConnectionString
             ' This call also saves settings and rebuilds Baglan.
             HedefVeritabaniSQLBaglanti()
         Catch ex As Exception
@@ -93,7 +93,9 @@ Public Class AktarimUI
             Sqlkomut.CommandText = "SELECT KDVKISNO,KDVKISORAN FROM [" & txtHedefMasterDb.Text.Replace("]", "]]") & "]..KDVKISIM"
 
             Dim sda = New SqlClient.SqlDataAdapter(Sqlkomut)
+            MasterKDVGrubu.Clear()
             sda.Fill(MasterKDVGrubu)
+            MasterConnec.Close()
             Return True
         Catch ex As Exception
             Return False
@@ -255,6 +257,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 Dim ObjManageStok = New ManageStok(SqlKaynakKomut, txtHedefStokVtAdi.Text, "")
                 If UserControl11.GridView1.GetSelectedRows().Length = 0 Then
                     Msg.Mesaj("Seçili Ürün Bulunamadı", True)
+                    Connec.Close()
                     Exit Sub
                 End If
                 Dim BilgiGoster = New FrmAktarimBilgiGoster
@@ -312,9 +315,9 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
                             If ModelStokFiyatlar.Count > 0 Then ModelStok.LISTSTKFIYAT = ModelStokFiyatlar
                             ListStok.Add(ModelStok)
-                            BilgiGoster.listDurum.Items.Add("Ürün Kodu: " & Me.UserControl11.GridView1.GetRowCellValue(kayit, "STOK_KODU").ToString & " Aktarıldı")
                             ' Each item is sent on its own as a one-element list.
                             If ListStok.Count > 0 Then ObjManageStok.CreateStok(ListStok)
+                            BilgiGoster.listDurum.Items.Add("Ürün Kodu: " & Me.UserControl11.GridView1.GetRowCellValue(kayit, "STOK_KODU").ToString & " Aktarıldı")
                             ' Keeps the progress window painting while the loop runs on the UI
                             ' thread.
                             Application.DoEvents()
@@ -327,14 +330,17 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 Me.Show()
                 BilgiGoster.BringToFront()
                 ' Commit happens only after every row has been attempted. An exception outside the
-                ' per-row handlers rolls everything back.
+                ' per-row handlers rolls everything back and goes on to the outer handler.
                 trx.Commit()
+                Connec.Close()
             Catch ex As Exception
                 Try
                     trx.Rollback()
                 Catch ex2 As Exception
                     Msg.Hata(ex2)
                 End Try
+                Connec.Close()
+                Throw
             End Try
         Catch ex As Exception
             Me.Show()
@@ -379,6 +385,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
                 If UserControl12.GridView1.GetSelectedRows().Length = 0 Then
                     Msg.Mesaj("Seçili Cari Bulunamadı", True)
+                    Connec.Close()
                     Exit Sub
                 End If
                 Dim BilgiGoster = New FrmAktarimBilgiGoster
@@ -436,18 +443,17 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                             ListAdres.Add(New ADRESLER() With {.ADRTIP = CariTip, .ADRKOD1 = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_KOD").ToString), .ADRREFNO = CariRefNo, .ADRITEMNO = CariItemNo, .ADRADRES1 = Adres1, .ADRADRES2 = Adres2, .ADRADRES3 = Adres3, .ADRPOSTAKOD = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "POSTAKODU").ToString), .ADRULKE = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "ULKE_KODU").ToString), .ADRIL = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_IL").ToString), .ADRILCE = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ILCE").ToString), .ADRTEL1 = StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "GSM1").ToString)})
                             ModelCari.LISTADRESLER = ListAdres
                             ListCari.Add(ModelCari)
-                            BilgiGoster.listDurum.Items.Add("Cari Kodu: " + StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_KOD").ToString) & " Aktarıldı")
                             ' Each account is inserted on its own as a one-element list, using the
                             ' transaction-bound command.
                             ObjManageCari.InsertCari(ListCari)
+                            BilgiGoster.listDurum.Items.Add("Cari Kodu: " + StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_KOD").ToString) & " Aktarıldı")
                             Application.DoEvents()
                         End If
                     Catch ex As Exception
                         BilgiGoster.listDurum.Items.Add("* * Cari Kodu: " & StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_KOD").ToString) & " Hatalı")
                     End Try
                 Next kayit
-                ' Commit is followed by closing the connection. The stock transfer leaves its
-                ' connection open.
+                ' Commit is followed by closing the connection.
                 trx.Commit()
                 Connec.Close()
                 BilgiGoster.lbclose.Visible = True
@@ -459,6 +465,8 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 Catch ex2 As Exception
                     Msg.Hata(ex2)
                 End Try
+                Connec.Close()
+                Throw
             End Try
         Catch ex As Exception
             Me.Show()
@@ -489,6 +497,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
             If UserControl13.GridView1.GetSelectedRows().Length = 0 Then
                 Msg.Mesaj("Seçili Reçete Bulunamadı", True)
+                Connec.Close()
                 Exit Sub
             End If
             Dim BilgiGoster = New FrmAktarimBilgiGoster
@@ -505,6 +514,8 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 For kayit As Integer = 0 To Me.UserControl13.GridView1.DataRowCount - 1
                     Try
                         If Me.UserControl13.GridView1.IsRowSelected(kayit) Then
+                            ' A failure rolls back to this savepoint: only this recipe's rows.
+                            trx.Save("Recete")
                             BilgiGoster.PrIlerleme.PerformStep()
                             BilgiGoster.PrIlerleme.Update()
                             ' One command object is reused for every statement, so its parameters
@@ -604,18 +615,18 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                                 Next
                                 BilgiGoster.listDurum.Items.Add("Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Bileşenleri eklendi ")
                             Catch ex As Exception
-                                ' Rollback discards everything done in this transaction so far,
-                                ' not only this recipe's component rows.
-                                trx.Rollback()
+                                ' Rolls back this recipe's header and component rows only.
+                                trx.Rollback("Recete")
                                 BilgiGoster.listDurum.Items.Add("Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Bileşenleri Hata Oluştu ")
+                                Continue For
                             End Try
 
                             BilgiGoster.listDurum.Items.Add("Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Varitabanına Eklendi ")
                         End If
 
                     Catch ex As Exception
-                        ' Same as above: this rolls back all work on the shared transaction.
-                        trx.Rollback()
+                        ' Same as above: this rolls back only this recipe's work.
+                        trx.Rollback("Recete")
                         BilgiGoster.listDurum.Items.Add("Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Hata oluştu ")
                     End Try
                 Next kayit
@@ -642,8 +653,8 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
     End Sub
 
     ''' <summary>
-    ''' Reads the full bill of materials for one product from the source database. Any failure
-    ''' returns an empty table, so the caller then inserts no component rows for that recipe.
+    ''' Reads the full bill of materials for one product from the source database. A failure is
+    ''' thrown to the caller, which then rolls that recipe back and reports it.
     ''' </summary>
     Private Function SetKaynakRecete(ReceteKodu As String) As DataTable
         Try
@@ -733,10 +744,10 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
             Sqlkomut.Parameters.AddWithValue("@ReceteKodu", ReceteKodu)
 
             sda.Fill(dt)
+            Connec.Close()
             Return dt
         Catch ex As Exception
-            Dim dt As New DataTable
-            Return dt
+            Throw
         End Try
 
     End Function
@@ -766,8 +777,8 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
     ''' </summary>
     Private Function KdvKisimGetir(gelenveri As Integer) As Integer
 
-        ' Fill appends to this table on each call of MasterKDVgrubuCek, so rows can repeat.
-        ' Because the first match wins, the result is unchanged.
+        ' MasterKDVgrubuCek empties this table before each fill, so it holds only the chosen
+        ' master database's rows.
         For q As Integer = 0 To MasterKDVGrubu.Rows.Count - 1
 
             If gelenveri = CType(MasterKDVGrubu(q)("KDVKISORAN").ToString, Integer) Then
@@ -933,7 +944,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
             End If
             SetDatabaseBilgi()
             ' Baglan is rebuilt from the source fields, even here in the target routine.
-            Baglan.ConnectionString = "Data Source='" & txtKaynakServer.Text & "';Initial Catalog='" & txtKaynakVtAdi.Text & "';Persist Security Info=True;User ID='" & txtKaynakKadi.Text & "';Password='" & txtKaynakSifre.Text & "'"
+            Baglan.ConnectionString = New SqlConnectionStringBuilder With {.DataSource = txtKaynakServer.Text, .InitialCatalog = txtKaynakVtAdi.Text, .PersistSecurityInfo = True, .UserID = txtKaynakKadi.Text, .Password = txtKaynakSifre.Text}.ConnectionString
         Catch ex As Exception
             Msg.Hata(ex)
         End Try
@@ -986,7 +997,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 End If
             End If
             SetDatabaseBilgi()
-            Baglan.ConnectionString = "Data Source='" & txtKaynakServer.Text & "';Initial Catalog='" & txtKaynakVtAdi.Text & "';Persist Security Info=True;User ID='" & txtKaynakKadi.Text & "';Password='" & txtKaynakSifre.Text & "'"
+            Baglan.ConnectionString = New SqlConnectionStringBuilder With {.DataSource = txtKaynakServer.Text, .InitialCatalog = txtKaynakVtAdi.Text, .PersistSecurityInfo = True, .UserID = txtKaynakKadi.Text, .Password = txtKaynakSifre.Text}.ConnectionString
         Catch ex As Exception
             Msg.Hata(ex)
         End Try

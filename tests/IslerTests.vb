@@ -109,7 +109,7 @@ Public Class IslerTests
         Assert.Equal("Ürün Aktarım İşlemi", bilgi.lbAktarilanModul.Text)
         Assert.Equal("4", bilgi.lbAktarilanSayi.Text)
         Assert.Equal("100%", bilgi.PrIlerleme.Text)
-        Assert.Equal({"Ürün Kodu: ARA1 Aktarıldı", "Ürün Kodu: ARA1 Hata Oluştu", "Ürün Kodu: HAM1 Aktarıldı", "Ürün Kodu: HAM2 Aktarıldı", "Ürün Kodu: MAMUL1 Aktarıldı"}, Satirlar(bilgi.listDurum))
+        Assert.Equal({"Ürün Kodu: ARA1 Hata Oluştu", "Ürün Kodu: HAM1 Aktarıldı", "Ürün Kodu: HAM2 Aktarıldı", "Ürün Kodu: MAMUL1 Aktarıldı"}, Satirlar(bilgi.listDurum))
         Assert.True(bilgi.lbclose.Visible)
         Assert.True(ui.Visible)
         bilgi.lbclose.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(bilgi.lbclose, {EventArgs.Empty})
@@ -131,6 +131,13 @@ Public Class IslerTests
                       " Ürünleri Aktarmak istediğinizden Emin Misiniz ...", "Ürünün aktarılacağı Veritabanını Seçiniz  ",
                       " Ürünleri Aktarmak istediğinizden Emin Misiniz ...", "Master Databaseyi Kontrol Ediniz İşlem Devam Edilemiyor "}, Mesajlar)
         Assert.Equal(0, Sorgu("hedef", "SELECT COUNT(*) FROM STKKART").Rows(0)(0))
+        ' The VAT groups come from the master database as it is now, not from earlier reads.
+        Calistir("master", "UPDATE KDVKISIM SET KDVKISNO = 7 WHERE KDVKISORAN = 18")
+        ui.txtHedefStokVtAdi.Text = "hedef"
+        ui.txtHedefMasterDb.Text = "master"
+        Isaretle(ui.UserControl11, "STOK_KODU", "HAM1")
+        ui.SimpleButton2.PerformClick()
+        Assert.Equal(7, Sorgu("hedef", "SELECT STKGENKDVNO FROM STKKART").Rows(0)(0))
     End Sub
 
     <Fact>
@@ -176,6 +183,34 @@ Public Class IslerTests
         ui.SimpleButton8.PerformClick()
         Assert.Equal({"** Reçete Kodu  : MAMUL1 Bulundu Aktarılmadı"}, Satirlar(Ilerleme().listDurum))
         Assert.Equal(4, Sorgu("hedef", "SELECT COUNT(*) FROM URTRECDETAY").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub J12_HataliReceteYalnizKendisiGeriAlinir_BilesenSorgusuHatasiBasligiYazmaz()
+        Calistir("kaynak", "UPDATE TBLESNSTMAS SET MAMULMU = 'E' WHERE STOKKODU = 'ARA1'; INSERT INTO TBLSTOKURM VALUES ('MAMUL1', 'HAM1', NULL, 1, 4)")
+        Dim ui = BagliPencere()
+        ui.XtraTabControl1.SelectedTabPage = ui.XtraTabPage3
+        ui.SimpleButton1.PerformClick()
+        Isaretle(ui.UserControl13, "URTRECKOD", "ARA1", "MAMUL1")
+        ui.SimpleButton8.PerformClick()
+        Dim receteler = Function() Sorgu("hedef", "SELECT URTRECKOD FROM URTRECKART").Rows.Cast(Of DataRow)().Select(Function(r) r(0).ToString())
+        Assert.Equal({"ARA1"}, receteler())
+        Assert.Equal(2, Sorgu("hedef", "SELECT COUNT(*) FROM URTRECDETAY").Rows(0)(0))
+        Assert.Equal("Reçete Kodu  : MAMUL1 Bileşenleri Hata Oluştu ", Satirlar(Ilerleme().listDurum).Last())
+        ' Every source connection that read a bill of materials was closed.
+        SqlConnection.ClearAllPools()
+        Dim acik = 0
+        For i = 1 To 40
+            acik = CInt(Sorgu("master", "SELECT COUNT(*) FROM pg_stat_activity WHERE datname = 'kaynak'").Rows(0)(0))
+            If acik = 0 Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        Assert.Equal(0, acik)
+        ' A bill of materials that can't be read leaves no header behind.
+        Calistir("kaynak", "DROP TABLE _GLB_SON_FIAT")
+        ui.SimpleButton8.PerformClick()
+        Assert.Equal({"ARA1"}, receteler())
+        Assert.Equal("Reçete Kodu  : MAMUL1 Hata oluştu ", Satirlar(Ilerleme().listDurum).Last())
     End Sub
 
     <Fact>

@@ -1,5 +1,6 @@
 ' Stand-in for SQL Server: one client connection. PRELOGIN, LOGIN7, SQL batches, RPC
-' sp_executesql and transaction manager requests are answered with PostgreSQL's results.
+' sp_executesql and transaction manager requests (savepoints too) are answered with PostgreSQL's
+' results.
 Imports System.IO
 Imports System.Net.Sockets
 Imports System.Numerics
@@ -152,15 +153,22 @@ Public Class Session
         Dim p = AllHeaders(msg)
         Dim request = BitConverter.ToUInt16(msg, p)
         Dim descriptor = BitConverter.GetBytes(1L)
-        Select Case request
-            Case 5
-                Tx = Db.BeginTransaction()
-                EnvChange(8, descriptor, 0)
-            Case 7, 8
-                If request = 7 Then Tx?.Commit() Else Tx?.Rollback()
-                Tx = Nothing
-                EnvChange(CByte(If(request = 7, 9, 10)), New Byte() {}, 0, descriptor)
-        End Select
+        ' Save (9) and rollback (8) carry a name, its length counted in bytes; a named rollback
+        ' goes back to that savepoint and the transaction stays open.
+        Dim name = If(request = 5, "", Encoding.Unicode.GetString(msg, p + 3, msg(p + 2)))
+        If request = 9 OrElse (request = 8 AndAlso name <> "") Then
+            Command(If(request = 9, "SAVEPOINT ", "ROLLBACK TO SAVEPOINT ") & """" & name.Replace("""", """""") & """", New List(Of Object)).ExecuteNonQuery()
+        Else
+            Select Case request
+                Case 5
+                    Tx = Db.BeginTransaction()
+                    EnvChange(8, descriptor, 0)
+                Case 7, 8
+                    If request = 7 Then Tx?.Commit() Else Tx?.Rollback()
+                    Tx = Nothing
+                    EnvChange(CByte(If(request = 7, 9, 10)), New Byte() {}, 0, descriptor)
+            End Select
+        End If
         Done(&HFD, 0, 0, 0)
     End Sub
 
