@@ -1,11 +1,8 @@
 Imports ObredexCommon
-Imports DevExpress.XtraGrid.Columns
 Imports System.Data.SqlClient
 Imports System.Data
 Imports System.Windows.Forms
-Imports DevExpress.XtraBars.Helpers
 Imports DevExpress.XtraEditors
-Imports DevExpress.XtraEditors.Controls
 Imports DevExpress.XtraGrid.Views.Grid
 Imports ObredexCommon.Obredex.Data.Eta.Manage
 Imports ObredexCommon.Obredex.Data.Eta.Models.ModelStokGrup

@@ -1,9 +1,3 @@
-Imports DevExpress.Utils
-Imports DevExpress.XtraEditors
-Imports System.Windows.Forms.VisualStyles.VisualStyleElement
-Imports ObredexCommon
-Imports ObredexForms
-
 Module StringExtensions
 
     ''' <summary>

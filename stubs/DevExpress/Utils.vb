@@ -1,5 +1,5 @@
-' Stand-in for DevExpress (not served by any registry): the DevExpress.Utils, DevExpress.Data and
-' namespace members that CallaRio's files call, over System.Windows.Forms.
+' Stand-in for DevExpress (not served by any registry): the DevExpress.Utils and DevExpress.Data
+' members that CallaRio's files call, over System.Windows.Forms.
 
 Namespace DevExpress.Utils
     Public Enum ToolTipAnchor
@@ -43,16 +43,4 @@ Namespace DevExpress.Data
     End Class
 
     Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
-End Namespace
-
-Namespace DevExpress.XtraBars.Helpers
-    ''' <summary>Holds the namespace that AktarimUI imports; nothing in it is called.</summary>
-    Public NotInheritable Class NamespaceHolder
-    End Class
-End Namespace
-
-Namespace DevExpress.XtraGrid.Columns
-    ''' <summary>Holds the namespace that AktarimUI imports; nothing in it is called.</summary>
-    Public NotInheritable Class NamespaceHolder
-    End Class
 End Namespace
