@@ -242,16 +242,16 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
             If Connec.State = ConnectionState.Open Then Connec.Close()
             Connec.Open()
-            Dim SqlKaynakKomut As New SqlCommand
-            SqlKaynakKomut.Connection = Connec
+            Dim SqlHedefKomut As New SqlCommand
+            SqlHedefKomut.Connection = Connec
             Dim trx As SqlTransaction = Connec.BeginTransaction()
-            SqlKaynakKomut.Transaction = trx
+            SqlHedefKomut.Transaction = trx
 
 
             Try
 
                 ' The manager receives the command that is already bound to the transaction.
-                Dim ObjManageStok = New ManageStok(SqlKaynakKomut, txtHedefStokVtAdi.Text, "")
+                Dim ObjManageStok = New ManageStok(SqlHedefKomut, txtHedefStokVtAdi.Text, "")
                 If UserControl11.GridView1.GetSelectedRows().Length = 0 Then
                     Msg.Mesaj("Seçili Ürün Bulunamadı", True)
                     Connec.Close()
@@ -359,15 +359,15 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
             If Connec.State = ConnectionState.Open Then Connec.Close()
             Connec.Open()
-            Dim SqlKaynakKomut As New SqlCommand
-            SqlKaynakKomut.Connection = Connec
+            Dim SqlHedefKomut As New SqlCommand
+            SqlHedefKomut.Connection = Connec
             Dim trx As SqlTransaction = Connec.BeginTransaction()
-            SqlKaynakKomut.Transaction = trx
+            SqlHedefKomut.Transaction = trx
 
 
             Try
 
-                Dim ObjManageCari = New ManageCari(SqlKaynakKomut, txtHedefCariVtAdi.Text, "")
+                Dim ObjManageCari = New ManageCari(SqlHedefKomut, txtHedefCariVtAdi.Text, "")
 
                 ' Type, reference and item number are always 0 for the single address written per
                 ' account.
@@ -375,7 +375,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                 Dim CariRefNo As Integer = 0
                 Dim CariItemNo As Integer = 0
                 ' These address variables are declared outside the loop and emptied for each row.
-                Dim VegerAdres As New List(Of String)
+                Dim AdresParcalari As New List(Of String)
                 Dim Adres1 As String = ""
                 Dim Adres2 As String = ""
                 Dim Adres3 As String = ""
@@ -428,11 +428,11 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                             ' are kept, so anything past 225 characters is dropped.
                             Adres1 = "" : Adres2 = "" : Adres3 = ""
                             If Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ADRES").ToString.Length > 0 Then
-                                VegerAdres = VeriyiParcalaraAyir(StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ADRES").ToString))
+                                AdresParcalari = VeriyiParcalaraAyir(StringExtensions.TurkceKarakter(Me.UserControl12.GridView1.GetRowCellValue(kayit, "CARI_ADRES").ToString))
                                 ' A missing piece becomes an empty string, never Nothing.
-                                Adres1 = If(VegerAdres.Count >= 1 AndAlso VegerAdres(0) IsNot Nothing, VegerAdres(0), "")
-                                Adres2 = If(VegerAdres.Count >= 2 AndAlso VegerAdres(1) IsNot Nothing, VegerAdres(1), "")
-                                Adres3 = If(VegerAdres.Count >= 3 AndAlso VegerAdres(2) IsNot Nothing, VegerAdres(2), "")
+                                Adres1 = If(AdresParcalari.Count >= 1 AndAlso AdresParcalari(0) IsNot Nothing, AdresParcalari(0), "")
+                                Adres2 = If(AdresParcalari.Count >= 2 AndAlso AdresParcalari(1) IsNot Nothing, AdresParcalari(1), "")
+                                Adres3 = If(AdresParcalari.Count >= 3 AndAlso AdresParcalari(2) IsNot Nothing, AdresParcalari(2), "")
 
                             End If
 
@@ -523,8 +523,8 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
                             ' headers.
                             SqlKomut.CommandText = "select count(*) from URTRECKART where  URTRECKOD=@URTRECKOD"
                             SqlKomut.Parameters.AddWithValue("@URTRECKOD", Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString)
-                            Dim VarmiContact As Integer = CInt(SqlKomut.ExecuteScalar())
-                            If VarmiContact > 0 Then
+                            Dim VarmiRecete As Integer = CInt(SqlKomut.ExecuteScalar())
+                            If VarmiRecete > 0 Then
                                 BilgiGoster.listDurum.Items.Add("** Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Bulundu Aktarılmadı")
                                 Continue For
                             End If
@@ -868,15 +868,15 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
         Try
 
-            Dim FiyBagSqlCom As New SqlClient.SqlConnectionStringBuilder
-            FiyBagSqlCom.DataSource = txtHedefServer.Text.Trim
-            FiyBagSqlCom.UserID = txtHedefKadi.Text.Trim
-            FiyBagSqlCom.Password = txtHedefSifre.Text.Trim
-            FiyBagSqlCom.IntegratedSecurity = False
-            FiyBagSqlCom.PersistSecurityInfo = True
+            Dim FiyBagConnBuilder As New SqlClient.SqlConnectionStringBuilder
+            FiyBagConnBuilder.DataSource = txtHedefServer.Text.Trim
+            FiyBagConnBuilder.UserID = txtHedefKadi.Text.Trim
+            FiyBagConnBuilder.Password = txtHedefSifre.Text.Trim
+            FiyBagConnBuilder.IntegratedSecurity = False
+            FiyBagConnBuilder.PersistSecurityInfo = True
             ' The catalog is taken from Text here, not SelectedItem.
-            FiyBagSqlCom.InitialCatalog = txtHedefStokVtAdi.Text
-            Dim FiyBagSqlConn = New SqlClient.SqlConnection(FiyBagSqlCom.ConnectionString)
+            FiyBagConnBuilder.InitialCatalog = txtHedefStokVtAdi.Text
+            Dim FiyBagSqlConn = New SqlClient.SqlConnection(FiyBagConnBuilder.ConnectionString)
             Islemler.Command = New SqlClient.SqlCommand With {.Connection = FiyBagSqlConn}
             Dim WfrmFiyatTip As New ObredexForms.FrmListStkFiyatTip
             If WfrmFiyatTip.ShowDialog = DialogResult.OK Then
