@@ -568,7 +568,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 
                             SqlKomut.ExecuteNonQuery()
                             BilgiGoster.listDurum.Items.Add("Reçete Kodu  : " & Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString & " Oluşturuldu")
-                            Dim DtbBilesenKayitlari As New DataTable
+                            Dim DtbBilesenKayitlari As DataTable
                             ' This table includes the root row for the product itself (ID '0'), so
                             ' that row is also inserted as a detail line.
                             DtbBilesenKayitlari = SetKaynakRecete(Me.UserControl13.GridView1.GetRowCellValue(kayit, "URTRECKOD").ToString)

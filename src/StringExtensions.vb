@@ -5,9 +5,7 @@ Module StringExtensions
     ''' through unchanged. A Nothing input throws.
     ''' </summary>
     Function TurkceKarakter(ByVal Gelenveri As String) As String
-        Dim Cikisveri As String
-        Cikisveri = Gelenveri.Replace("Þ", "Ş").Replace("Ý", "İ").Replace("Ð", "Ğ")
-        Return Cikisveri
+        Return Gelenveri.Replace("Þ", "Ş").Replace("Ý", "İ").Replace("Ð", "Ğ")
     End Function
 
     ''' <summary>
@@ -17,35 +15,35 @@ Module StringExtensions
     ''' </summary>
     Function OzelKarekter(ByVal deger As String, ByVal kontrol As Boolean) As String
         If kontrol = True Then
-            deger = deger.Replace("/", " ").ToString
-            deger = deger.Replace("!", " ").ToString
-            deger = deger.Replace("#", " ").ToString
-            deger = deger.Replace("$", " ").ToString
-            deger = deger.Replace("&", " ").ToString
-            deger = deger.Replace("'", " ").ToString
-            deger = deger.Replace("(", " ").ToString
-            deger = deger.Replace(")", " ").ToString
-            deger = deger.Replace("*", " ").ToString
-            deger = deger.Replace("+", " ").ToString
-            deger = deger.Replace(",", " ").ToString
-            deger = deger.Replace(":", " ").ToString
-            deger = deger.Replace(";", " ").ToString
-            deger = deger.Replace("=", " ").ToString
-            deger = deger.Replace("?", " ").ToString
-            deger = deger.Replace("@", " ").ToString
-            deger = deger.Replace("[", " ").ToString
-            deger = deger.Replace("]", " ").ToString
-            deger = deger.Replace("-", " ").ToString
-            deger = deger.Replace("<", " ").ToString
-            deger = deger.Replace(">", " ").ToString
-            deger = deger.Replace("\", " ").ToString
-            deger = deger.Replace("{", " ").ToString
-            deger = deger.Replace("}", " ").ToString
-            deger = deger.Replace("%", " ").ToString
-            deger = deger.Replace("'", " ").ToString
-            deger = deger.Replace("""", " ").ToString
-            deger = deger.Replace("é", " ").ToString
-            deger = deger.Replace(".", " ").ToString
+            deger = deger.Replace("/", " ")
+            deger = deger.Replace("!", " ")
+            deger = deger.Replace("#", " ")
+            deger = deger.Replace("$", " ")
+            deger = deger.Replace("&", " ")
+            deger = deger.Replace("'", " ")
+            deger = deger.Replace("(", " ")
+            deger = deger.Replace(")", " ")
+            deger = deger.Replace("*", " ")
+            deger = deger.Replace("+", " ")
+            deger = deger.Replace(",", " ")
+            deger = deger.Replace(":", " ")
+            deger = deger.Replace(";", " ")
+            deger = deger.Replace("=", " ")
+            deger = deger.Replace("?", " ")
+            deger = deger.Replace("@", " ")
+            deger = deger.Replace("[", " ")
+            deger = deger.Replace("]", " ")
+            deger = deger.Replace("-", " ")
+            deger = deger.Replace("<", " ")
+            deger = deger.Replace(">", " ")
+            deger = deger.Replace("\", " ")
+            deger = deger.Replace("{", " ")
+            deger = deger.Replace("}", " ")
+            deger = deger.Replace("%", " ")
+            deger = deger.Replace("'", " ")
+            deger = deger.Replace("""", " ")
+            deger = deger.Replace("é", " ")
+            deger = deger.Replace(".", " ")
         End If
         Return deger
     End Function
