@@ -2,8 +2,8 @@ Imports System.Data.SqlClient
 Imports ObredexCommon
 Imports Xunit
 
-''' <summary>One test per job of shared/JOBS.md, through AktarimUI as the program joins it, on the
-''' SQL Server stand-in; then the rules and error paths the jobs rest on.</summary>
+''' <summary>One test per task of the program, through AktarimUI as the program joins it, on the
+''' SQL Server stand-in; then the rules and error paths the tasks rest on.</summary>
 <Collection("UI")>
 Public Class IslerTests
     Public Sub New()
@@ -11,7 +11,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J1_J5_BaslangicKayitliAlanlariVeHedefListesiniGetirir()
+    Public Sub BaslangicKayitliAlanlariVeHedefListesiniGetirir()
         Dim ilk = BagliPencere()
         ilk.SimpleButton6.PerformClick()
         ilk.Close()
@@ -29,7 +29,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J2_AktarimSekmeleriAltiAlanDoluykenAcik()
+    Public Sub AktarimSekmeleriAltiAlanDoluykenAcik()
         Dim ui = Pencere()
         Assert.True(ui.PanelControl2.Enabled)
         ui.txtHedefKadi.Text = " "
@@ -40,7 +40,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J3_KaynakBaglantisiVeritabanlariniListeler_YanlisSifreHataGosterir()
+    Public Sub KaynakBaglantisiVeritabanlariniListeler_YanlisSifreHataGosterir()
         Dim ui = Pencere()
         ui.SimpleButton5.PerformClick()
         Assert.Equal({"Bağlantı Başarılı"}, Mesajlar)
@@ -52,7 +52,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J4_HedefBaglantisiDortListeyiDoldurur()
+    Public Sub HedefBaglantisiDortListeyiDoldurur()
         Dim ui = Pencere()
         ui.SimpleButton6.PerformClick()
         For Each c In {ui.txtHedefStokVtAdi, ui.txtHedefMasterDb, ui.txtHedefCariVtAdi, ui.txtHedefReceteVtAdi}
@@ -62,7 +62,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J6_FiyatNumarasiSecilenAlanaYazilir()
+    Public Sub FiyatNumarasiSecilenAlanaYazilir()
         Dim ui = BagliPencere()
         FiyatSatiri = 1
         Dim dugme = ui.txtHedefSatisFiyNo.Controls.OfType(Of FlowLayoutPanel)().Single().Controls.OfType(Of Button)().Single()
@@ -72,7 +72,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J7_StokListesiFiyatNumarasiIster_SonraKoduSiraliListeler()
+    Public Sub StokListesiFiyatNumarasiIster_SonraKoduSiraliListeler()
         Dim ui = BagliPencere()
         ui.SimpleButton4.PerformClick()
         ui.txtHedefAlisFiyNo.Text = "1"
@@ -94,7 +94,7 @@ Public Class IslerTests
     End Function
 
     <Fact>
-    Public Sub J8_J13_StokKartlariBarkodVeFiyatlarlaAktarilir_HataliSatirDigerleriniDurdurmaz()
+    Public Sub StokKartlariBarkodVeFiyatlarlaAktarilir_HataliSatirDigerleriniDurdurmaz()
         Calistir("hedef", "INSERT INTO STKKART (STKKOD) VALUES ('ARA1')")
         Dim ui = StokListesi()
         Isaretle(ui.UserControl11, "STOK_KODU", "ARA1", "HAM1", "HAM2", "MAMUL1")
@@ -117,7 +117,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J8_StokAktarimiMesajlari_VeriTabaniYokSeciliSatirYokMasterYok()
+    Public Sub StokAktarimiMesajlari_VeriTabaniYokSeciliSatirYokMasterYok()
         Dim ui = StokListesi()
         Yanitlar.Enqueue(DialogResult.Cancel)
         ui.SimpleButton2.PerformClick()
@@ -141,7 +141,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J9_J10_CariListesiVeAktarimi_AdresParcalariVeTurkceHarfler()
+    Public Sub CariListesiVeAktarimi_AdresParcalariVeTurkceHarfler()
         Dim ui = BagliPencere()
         ui.XtraTabControl1.SelectedTabPage = ui.XtraTabPage2
         ui.txtHedefCariVtAdi.Text = ""
@@ -164,7 +164,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J11_J12_ReceteListesiVeAktarimi_TumBilesenAgaci_IkinciAktarimAtlanir()
+    Public Sub ReceteListesiVeAktarimi_TumBilesenAgaci_IkinciAktarimAtlanir()
         Dim ui = BagliPencere()
         ui.XtraTabControl1.SelectedTabPage = ui.XtraTabPage3
         ui.SimpleButton1.PerformClick()
@@ -186,7 +186,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J12_HataliReceteYalnizKendisiGeriAlinir_BilesenSorgusuHatasiBasligiYazmaz()
+    Public Sub HataliReceteYalnizKendisiGeriAlinir_BilesenSorgusuHatasiBasligiYazmaz()
         Calistir("kaynak", "UPDATE TBLESNSTMAS SET MAMULMU = 'E' WHERE STOKKODU = 'ARA1'; INSERT INTO TBLSTOKURM VALUES ('MAMUL1', 'HAM1', NULL, 1, 4)")
         Dim ui = BagliPencere()
         ui.XtraTabControl1.SelectedTabPage = ui.XtraTabPage3
@@ -214,7 +214,7 @@ Public Class IslerTests
     End Sub
 
     <Fact>
-    Public Sub J14_BaskaProgramBaglantiyiVerir()
+    Public Sub BaskaProgramBaglantiyiVerir()
         Islemler.MasterName = "master"
         Dim ui As New AktarimUI(New SqlConnection($"Data Source={Sunucu};Initial Catalog=hedef;User ID={Kullanici};Password={Sifre}"))
         Assert.Equal(Sunucu, ui.txtKaynakServer.Text)
