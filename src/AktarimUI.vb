@@ -864,7 +864,7 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
     ''' database before the dialog opens, and the first chosen entry's FiyNo goes into whichever
     ''' editor raised the click.
     ''' </summary>
-    Private Sub ButtonEdit2_ButtonClick(sender As System.Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles txtHedefSatisFiyNo.ButtonClick, txtHedefAlisFiyNo.ButtonClick
+    Private Sub txtHedefSatisFiyNo_ButtonClick(sender As System.Object, e As DevExpress.XtraEditors.Controls.ButtonPressedEventArgs) Handles txtHedefSatisFiyNo.ButtonClick, txtHedefAlisFiyNo.ButtonClick
 
         Try
 
