@@ -654,27 +654,26 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
     ''' thrown to the caller, which then rolls that recipe back and reports it.
     ''' </summary>
     Private Function SetKaynakRecete(ReceteKodu As String) As DataTable
-        Try
-            ' Secili Database Baglantisi 
-            Dim ConnBuilder = New SqlConnectionStringBuilder(Baglan.ConnectionString)
-            ConnBuilder.InitialCatalog = txtKaynakVtAdi.SelectedItem
-            Dim Connec = New SqlClient.SqlConnection(ConnBuilder.ConnectionString)
+        ' Secili Database Baglantisi 
+        Dim ConnBuilder = New SqlConnectionStringBuilder(Baglan.ConnectionString)
+        ConnBuilder.InitialCatalog = txtKaynakVtAdi.SelectedItem
+        Dim Connec = New SqlClient.SqlConnection(ConnBuilder.ConnectionString)
 
-            If Connec.State = ConnectionState.Open Then Connec.Close()
-            Connec.Open()
-            Dim Sqlkomut As New SqlCommand
-            Sqlkomut.Connection = Connec
+        If Connec.State = ConnectionState.Open Then Connec.Close()
+        Connec.Open()
+        Dim Sqlkomut As New SqlCommand
+        Sqlkomut.Connection = Connec
 
-            Dim sda As New SqlClient.SqlDataAdapter(Sqlkomut)
-            Dim dt As New DataTable()
+        Dim sda As New SqlClient.SqlDataAdapter(Sqlkomut)
+        Dim dt As New DataTable()
 
-            ' The recursive CTE walks components of components. ID is the parent's ID plus '.'
-            ' plus a row number ordered by HAM_KODU, and PARENTID is the parent's ID, with '0' for
-            ' the first level. For example, a product with components B and C gives B the ID "1"
-            ' and C the ID "2", and C's own components get IDs beginning "2.". The final UNION
-            ' adds a row for the product itself with ID '0'. OPTION (maxrecursion 0) lifts SQL
-            ' Server's default recursion limit, so deep recipes are not cut off.
-            Sqlkomut.CommandText = " DECLARE   @MAMULKOD varchar(40),
+        ' The recursive CTE walks components of components. ID is the parent's ID plus '.'
+        ' plus a row number ordered by HAM_KODU, and PARENTID is the parent's ID, with '0' for
+        ' the first level. For example, a product with components B and C gives B the ID "1"
+        ' and C the ID "2", and C's own components get IDs beginning "2.". The final UNION
+        ' adds a row for the product itself with ID '0'. OPTION (maxrecursion 0) lifts SQL
+        ' Server's default recursion limit, so deep recipes are not cut off.
+        Sqlkomut.CommandText = " DECLARE   @MAMULKOD varchar(40),
     @URETIMADETI INT;
 	set @MAMULKOD=@ReceteKodu;
 	set @URETIMADETI =1;
@@ -736,16 +735,13 @@ WHERE  (STOK_KODU IN (SELECT STOKKODU FROM [" & txtKaynakVtAdi.Text.Replace("]",
 		ISNULL((SELECT  TOP 1 [$ FIAT] FROM _GLB_SON_FIAT WHERE [STOK KODU]=@MAMULKOD),0) as SONFIY,
 		ISNULL((SELECT COUNT(*) FROM TBLSTOKURM F WHERE F.MAMUL_KODU=@MAMULKOD),0) AS SAY
     OPTION (maxrecursion 0);"
-            ' The recipe code goes in as a parameter and is assigned to @MAMULKOD inside the
-            ' batch.
-            Sqlkomut.Parameters.AddWithValue("@ReceteKodu", ReceteKodu)
+        ' The recipe code goes in as a parameter and is assigned to @MAMULKOD inside the
+        ' batch.
+        Sqlkomut.Parameters.AddWithValue("@ReceteKodu", ReceteKodu)
 
-            sda.Fill(dt)
-            Connec.Close()
-            Return dt
-        Catch ex As Exception
-            Throw
-        End Try
+        sda.Fill(dt)
+        Connec.Close()
+        Return dt
 
     End Function
 

@@ -1,6 +1,5 @@
 ' Stand-in for DevExpress (not served by any registry): the grid control and its view as CallaRio's
 ' files call them, over a DataGridView bound to the DataTable given as DataSource.
-Imports DevExpress.Data
 
 Namespace DevExpress.XtraGrid
     Public Class GridControl
@@ -48,8 +47,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
         Private Const CheckColumn = "CheckboxSelector"
         Private _grid As GridControl
 
-        Public Event SelectionChanged As SelectionChangedEventHandler
-
         Public Sub New()
             OptionsSelection = New GridOptionsSelection(Me)
         End Sub
@@ -63,7 +60,6 @@ Namespace DevExpress.XtraGrid.Views.Grid
             Set(value As GridControl)
                 _grid = value
                 AddHandler value.CurrentCellDirtyStateChanged, Sub() If _grid.IsCurrentCellDirty Then _grid.CommitEdit(DataGridViewDataErrorContexts.Commit)
-                AddHandler value.CellValueChanged, Sub(s, e) If e.ColumnIndex >= 0 AndAlso _grid.Columns(e.ColumnIndex).Name = CheckColumn Then RaiseEvent SelectionChanged(Me, New SelectionChangedEventArgs())
             End Set
         End Property
 

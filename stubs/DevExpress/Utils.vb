@@ -41,6 +41,4 @@ Namespace DevExpress.Data
     Public Class SelectionChangedEventArgs
         Inherits EventArgs
     End Class
-
-    Public Delegate Sub SelectionChangedEventHandler(sender As Object, e As SelectionChangedEventArgs)
 End Namespace
